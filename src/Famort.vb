@@ -350,13 +350,11 @@ Public Class Famort
             dPrincipalGrandTotal += (dPAYMENTS(nMCtr, 3))
             sTAM = IHS001.DecimalToMoney(dPAYMENTS(nMCtr, 3))
             RTB1.Text &= SetLength(True, nSizes(3), " ", sTAM & " ") & "|"
-            ' On the last scheduled row, any balance still owed is added to the payment and the
-            ' balance is shown as zero. The interest column has already been written by this
-            ' point, so its displayed value is not changed.
+            ' On the last scheduled row, any balance still owed is added to the principal and the
+            ' payment, and the balance is shown as zero. The principal total counts it once, below.
             If nMCtr = nPayments And dPAYMENTS(nMCtr, 6) > 0.0 Then
                 dPAYMENTS(nMCtr, 5) += dPAYMENTS(nMCtr, 6) 'add balance to prin and pymt
-                dPAYMENTS(nMCtr, 3) += dPAYMENTS(nMCtr, 6) 'add balance to prin and pymt
-                dPrincipalTotal += (dPAYMENTS(nMCtr, 6))
+                dPAYMENTS(nMCtr, 4) += dPAYMENTS(nMCtr, 6) 'add balance to prin and pymt
                 dPAYMENTS(nMCtr, 6) = 0.0
             End If
             sTAM = IHS001.DecimalToMoney(dPAYMENTS(nMCtr, 4))
@@ -554,8 +552,8 @@ Public Class Famort
         End If
 
         dIR = Val(TextBox4.Text)
-        ' Rates from 0 to 40 percent are accepted.
-        If dIR < 0.0 Or dIR > 40.0 Then
+        ' Rates above 0 and up to 40 percent are accepted.
+        If dIR <= 0.0 Or dIR > 40.0 Then
             ErrorProvider1.SetError(TextBox4, "Invalid interest rate entered--fix and try again")
             TextBox4.Focus()
             Exit Sub
