@@ -255,7 +255,7 @@ Public Class Famort
             ' Interest is rounded to whole cents before anything else uses it. At 12% a year, dMIR
             ' is 0.01, so a 15000.00 balance gives 150.00 of interest. Note that CInt rounds exact
             ' halves to the even value.
-            dMIInterest = CInt((dMIR * curPrin + 0.005) * 100) * 0.01
+            dMIInterest = CInt(dMIR * curPrin * 100) * 0.01
             ' When the remaining balance is below the regular payment, the payment shrinks to
             ' balance plus interest. That keeps the final row from overpaying.
             If curPrin < dPayment Then dPayment = curPrin + dMIInterest
@@ -311,8 +311,8 @@ Public Class Famort
 
         Next
         ' Marks the row after the last one calculated as fully paid. A full run of the loop leaves
-        ' nMCtr at nPayments + 1, so the payment count must stay below the first bound of
-        ' dPAYMENTS.
+        ' nMCtr at nPayments + 1, so the Button3 handler keeps the payment count two below the
+        ' first bound of dPAYMENTS.
         dPAYMENTS(nMCtr + 1, 6) = 0
         '----- SCREEN DISPLAY
         sPgmName = "FAMORT @ IODIR"
@@ -376,6 +376,7 @@ Public Class Famort
             End If
 
             RTB1.Text &= vbCrLf
+            lCtr += 1
 
             bEEnd = False
             ' Totals follow every December row. AnnualTots never resets dInterestTotal or
@@ -479,8 +480,12 @@ Public Class Famort
 
 
         'compute what the payment should be
-        dTerm = 1 - (1 + dMIR) ^ (-nMonths)
-        dTerm = dMIR / dTerm
+        If dMIR = 0.0 Then
+            dTerm = 1 / nMonths
+        Else
+            dTerm = 1 - (1 + dMIR) ^ (-nMonths)
+            dTerm = dMIR / dTerm
+        End If
 
         ' Rounds to the nearest cent, and the tiny extra above 0.005 pushes exact halves up. For
         ' 15000 at 12% over 36 months the factor is about 0.0332143, giving a payment of 498.21.
@@ -552,8 +557,8 @@ Public Class Famort
         End If
 
         dIR = Val(TextBox4.Text)
-        ' Rates above 0 and up to 40 percent are accepted.
-        If dIR <= 0.0 Or dIR > 40.0 Then
+        ' Rates from 0 to 40 percent are accepted.
+        If dIR < 0.0 Or dIR > 40.0 Then
             ErrorProvider1.SetError(TextBox4, "Invalid interest rate entered--fix and try again")
             TextBox4.Focus()
             Exit Sub
@@ -582,7 +587,7 @@ Public Class Famort
             End If
         End If
         nPayments = Val(TextBox6.Text)
-        If nPayments <= 0 Then
+        If nPayments <= 0 Or nPayments > UBound(dPAYMENTS) - 2 Then
             ErrorProvider1.SetError(TextBox6, "Enter number of payments")
             TextBox6.Focus()
             Exit Sub
@@ -743,8 +748,7 @@ Public Class Famort
         FontDialog1.FixedPitchOnly = True
         FontDialog1.FontMustExist = True
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        RTB1.Font = FontDialog1.Font
+        If FontDialog1.ShowDialog() = DialogResult.OK Then RTB1.Font = FontDialog1.Font
     End Sub
 
     ''' <summary>
@@ -920,6 +924,7 @@ OUTHERE:
         Catch ex As Exception
             MsgBox("Main configuration file cannot be written--check your configuration and permissions.", _
                     vbCritical, Me.Text & " Error 61")
+            Exit Sub
         End Try
 
         Print(nFC, "<TechSupportReg>" & vbCrLf)
@@ -1010,7 +1015,7 @@ OUTHERE:
         If LCase(sLine) <> "<techsupportreg>" Then
             MsgBox("Your main configuration file is missing--installation is corrupt. Reconfigure or reinstall now.", _
                     vbCritical, Me.Text & " Error (1053)")
-
+            FileClose(nFC)
             Exit Sub
 
         End If

@@ -103,13 +103,13 @@ Public Class FamortTests
         StringAssert.IsMatch("^1 +\|Jan +\|2008 *\| +\$150\.00 \| +\$348\.21 \|", Row(1))
         Dim Lines As String() = F.RTB1.Lines
         Assert.AreEqual(Totals(2008), Lines(Array.IndexOf(Lines, Row(12)) + 1))
-        StringAssert.IsMatch("^36 +\|Dec +\|2010 *\|.*\| +\$498\.58 \| +\$0\.00 \* \|$", Row(36))
+        StringAssert.IsMatch("^36 +\|Dec +\|2010 *\|.*\| +\$498\.40 \| +\$0\.00 \* \|$", Row(36))
         Assert.IsTrue(F.Button1.Enabled)
     End Sub
 
     <Test> Public Sub FinalRowAddsTheBalanceToPrincipalAndPayment()
         Loan("250000", "3", "2009", "6.25", "360")
-        StringAssert.IsMatch("^360 +\|Feb +\|2039 *\| +\$8\.02 \| +\$1,539\.69 \| +\$1,547\.71 \|", Row(360))
+        StringAssert.IsMatch("^360 +\|Feb +\|2039 *\| +\$7\.99 \| +\$1,534\.61 \| +\$1,542\.60 \|", Row(360))
         StringAssert.EndsWith(" $250,000.00 |", Totals(2039))
     End Sub
 
@@ -117,13 +117,19 @@ Public Class FamortTests
     <TestCase("15000", "13", "2008", "12.0", "36", "TextBox2", "Invalid begin-payment month entered--fix and try again")>
     <TestCase("15000", "1", "1975", "12.0", "36", "TextBox3", "Invalid begin-payment year entered--fix and try again")>
     <TestCase("15000", "1", "2008", "41", "36", "TextBox4", "Invalid interest rate entered--fix and try again")>
-    <TestCase("15000", "1", "2008", "0", "36", "TextBox4", "Invalid interest rate entered--fix and try again")>
     <TestCase("15000", "1", "2008", "12.0", "", "TextBox5", "Enter monthly payment or number of payments--not both")>
+    <TestCase("15000", "1", "2008", "12.0", "499", "TextBox6", "Enter number of payments")>
     Public Sub BadFieldIsMarkedAndNoScheduleIsMade(ByVal sPrincipal As String, ByVal sMonth As String, ByVal sYear As String, ByVal sRate As String, ByVal sPayments As String, ByVal sBox As String, ByVal sError As String)
         Loan(sPrincipal, sMonth, sYear, sRate, sPayments)
         Assert.AreEqual(sError, F.ErrorProvider1.GetError(CType(F.Controls(sBox), Control)))
         Assert.AreEqual("", F.RTB1.Text)
         Assert.IsFalse(F.Button1.Enabled)
+    End Sub
+
+    <Test> Public Sub ZeroRateSplitsThePrincipalEvenly()
+        Loan("15000", "1", "2008", "0", "36")
+        Assert.AreEqual("416.67", F.TextBox5.Text)
+        StringAssert.IsMatch("^36 +\|Dec +\|2010 *\| +\$0\.00 \| +\$416\.55 \| +\$416\.55 \| +\$0\.00 \* \|$", Row(36))
     End Sub
 
     <Test> Public Sub ExtraAmountOfZeroIsRefused()
@@ -179,6 +185,13 @@ Public Class FamortTests
         Run("FontToolStripMenuItem_Click")
         Assert.IsTrue(F.FontDialog1.FixedPitchOnly)
         Assert.AreEqual(F.FontDialog1.Font, F.RTB1.Font)
+        Dim Before As System.Drawing.Font = F.RTB1.Font
+        WhenShown(Sub(D)
+                      F.FontDialog1.Font = New System.Drawing.Font(System.Drawing.FontFamily.GenericSerif, 20)
+                      Press(D, "Cancel")
+                  End Sub)
+        Run("FontToolStripMenuItem_Click")
+        Assert.AreEqual(Before, F.RTB1.Font)
     End Sub
 
     <Test> Public Sub RegistrationIsSavedEncryptedAndReadBack()
@@ -206,6 +219,23 @@ Public Class FamortTests
         Assert.IsTrue(Shown.CheckBox21.Checked)
         Assert.IsFalse(Shown.CheckBox22.Checked)
         Assert.AreEqual(sSaved, File.ReadAllText(sCfg))
+    End Sub
+
+    <Test> Public Sub ConfigThatCannotBeWrittenIsReportedOnly()
+        SetField("sMainConfiguration", Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString, "MainFam.cfg"))
+        Dim sCaption As String = ""
+        WhenShown(Sub(M)
+                      WhenShown(Sub(R)
+                                    WhenShown(Sub(E)
+                                                  sCaption = E.Text
+                                                  Press(E, "OK")
+                                              End Sub)
+                                    Press(R, "OK")
+                                End Sub)
+                      Press(M, "OK")
+                  End Sub)
+        Run("RegistrationEntryToolStripMenuItem_Click")
+        StringAssert.EndsWith("Error 61", sCaption)
     End Sub
 
     <Test> Public Sub ConfigEntryThatDoesNotDecryptIsLeftOut()
