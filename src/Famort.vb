@@ -1053,7 +1053,7 @@ OUTHERE:
         Dim nTagEnd As Int16
         Dim sTAG As String = Nothing
         Dim sPL As String
-        Dim sTariffName As String
+        Dim sCloseTag As String
         IHSSEC = New IHSsecurityClass
 
         Try
@@ -1107,12 +1107,12 @@ OUTHERE:
                 sVAR = sPL
                 sL = Mid(sL, nTagEnd + 1, Len(sL) - nTagEnd)
                 nLen = Len(sPL) + 3
-                sTariffName = UCase(Mid(sL, Len(sL) - nLen + 2, Len(sPL) + 1))
+                sCloseTag = UCase(Mid(sL, Len(sL) - nLen + 2, Len(sPL) + 1))
                 sPL = UCase(sPL)
 
                 ' With no matching closing tag on this line, sVAR stays open and the rest of the
                 ' line is used as the value.
-                If Not sTariffName = "/" & sPL Then GoTo EMBEDDED
+                If Not sCloseTag = "/" & sPL Then GoTo EMBEDDED
                 sVAR = ""
                 sL = Mid(sL, 1, Len(sL) - nLen)
 
