@@ -264,8 +264,8 @@ Public Class Famort
             nMo = nMo + 1
             If nMo > 12 Then nYr = nYr + 1 : nMo = 1
 
-            dPAYMENTS(nMCtr, 0) = nMo.ToString
-            dPAYMENTS(nMCtr, 1) = nYr.ToString
+            dPAYMENTS(nMCtr, 0) = nMo
+            dPAYMENTS(nMCtr, 1) = nYr
             dPAYMENTS(nMCtr, 2) = dMIR
             dPAYMENTS(nMCtr, 3) = dMIInterest
             dPAYMENTS(nMCtr, 4) = dMIPrin
@@ -849,9 +849,9 @@ Public Class Famort
             bCancelled = True
             j = MsgBox("Shall I keep your registration data as entered so far?", _
                     MsgBoxStyle.Question + MsgBoxStyle.YesNo, Me.Text & " (2767)")
-            ' 7 is the No answer. Choosing No discards what was entered; choosing Yes still saves
-            ' it but skips the licence result.
-            If j = 7 Then GoTo OUTHERE
+            ' Choosing No discards what was entered; choosing Yes still saves it but skips the
+            ' licence result.
+            If j = vbNo Then GoTo OUTHERE
         End If
 
         sCustTitle = RegForm.ComboBox5.Text
